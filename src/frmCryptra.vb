@@ -767,6 +767,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             If booleanUsingcompression Then
                 stringZipOp = "Compression"
                 frmBusy.ShowDialog()
+                frmBusy.Dispose()    'Mono raises Shown once a form; the next operation needs a new one.
                 Me.Refresh()
                 If int64TempFullWorkFilenameSize > int64WorkFileSize Then
                     int64_OTPbytesGainLoss = int64TempFullWorkFilenameSize - int64WorkFileSize
@@ -975,6 +976,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             long3ToSkip = int64_OTPfileStartPosition
             fsWork.Position = int64EncryptedFileHeaderLen
             pbrProgress.Maximum = startingLen \ valIncrement
+            fsOTP.Position = long3ToSkip
             For statusblock = 1 To int32NumOfMillions
                 int64InputFileBytesRead = fsWork.Read(arrWorkBytesD, 0, int32OneMillion)
                 int64_OTPfileBytesRead = fsOTP.Read(arrOTPBytesD, 0, int32OneMillion)
@@ -1014,6 +1016,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                     booleanSelectAnotherPath = False
                     Do
                         frmBusy.ShowDialog()
+                        frmBusy.Dispose()    'Mono raises Shown once a form; the next operation needs a new one.
                         If booleanSelectAnotherPath = True Then
                             fbdSaveDir = New FolderBrowserDialog
                             With fbdSaveDir

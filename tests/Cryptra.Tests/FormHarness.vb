@@ -4,7 +4,7 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs a test body on a thread of its own, as the program's UI thread, and answers the message
+''' Runs a test body on the program's UI thread, and answers the message
 ''' boxes it shows the way a user would.
 ''' </summary>
 Friend Class FormHarness
@@ -20,22 +20,49 @@ Friend Class FormHarness
         timerPoll.Start()
     End Sub
 
-    Public Shared Sub Run(ByVal answer As Func(Of String, DialogResult), ByVal body As Action(Of FormHarness))
-        Dim failure As Exception = Nothing
+    ' One UI thread for all tests, as the program has one: Mono posts a background worker's
+    ' completion to the thread that first showed a form.
+    Private Shared ReadOnly controlUiThread As Control = fncStartUiThread()
+
+    Private Shared Function fncStartUiThread() As Control
+        Dim controlOnThread As Control = Nothing
+        Dim ready As New ManualResetEventSlim()
         Dim thread As New Thread(Sub()
-                                     Try
-                                         Using harness As New FormHarness(answer)
-                                             body(harness)
-                                         End Using
-                                     Catch ex As Exception
-                                         failure = ex
-                                     End Try
+                                     controlOnThread = New Control()
+                                     controlOnThread.CreateControl()
+                                     ready.Set()
+                                     Application.Run()
                                  End Sub)
+        thread.IsBackground = True
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
-        thread.Join()
+        ready.Wait()
+        Return controlOnThread
+    End Function
+
+    Public Shared Sub Run(ByVal answer As Func(Of String, DialogResult), ByVal body As Action(Of FormHarness))
+        Dim failure As Exception = Nothing
+        controlUiThread.Invoke(New MethodInvoker(Sub()
+                                                     Try
+                                                         Using harness As New FormHarness(answer)
+                                                             body(harness)
+                                                         End Using
+                                                     Catch ex As Exception
+                                                         failure = ex
+                                                     End Try
+                                                 End Sub))
         If failure IsNot Nothing Then Throw New Exception("Failed on the UI thread", failure)
     End Sub
+
+    ''' <summary>Shows the program's main form; what its load says of the test host's own command line is dropped.</summary>
+    Public Function ShowMainForm() As Global.Cryptra.frmCryptra
+        booleanUsingcompression = False    ' as at a fresh start, whatever an earlier test ticked
+        Dim form = Global.Cryptra.My.MyProject.Forms.frmCryptra
+        form.Show()
+        Application.DoEvents()
+        Messages.Clear()
+        Return form
+    End Function
 
     ''' <summary>Pumps messages until the condition holds or the time runs out.</summary>
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
@@ -58,5 +85,9 @@ Friend Class FormHarness
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timerPoll.Dispose()
+        ' Forms left open on this thread would hang the next test's modal dialogs.
+        For Each formOpen In Application.OpenForms.Cast(Of Form)().ToList()
+            formOpen.Dispose()
+        Next
     End Sub
 End Class
