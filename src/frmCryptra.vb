@@ -1208,6 +1208,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         procDelete.StartInfo.FileName = strTempPath & "sdelete.exe"
         procDelete.StartInfo.CreateNoWindow = True
         procDelete.Start()
+        procDelete.WaitForExit()
         Try
             IO.File.Delete(strTempPath & "sdelete.exe")
         Catch ex As UnauthorizedAccessException

@@ -12,6 +12,8 @@ Friend Class FormHarness
 
     ''' <summary>The text of every message box shown, in order.</summary>
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Called with each other modal dialog the program shows.</summary>
+    Public OnDialog As Action(Of Form)
     Private ReadOnly funcAnswer As Func(Of String, DialogResult)
     Private WithEvents timerPoll As New System.Windows.Forms.Timer With {.Interval = 50}
 
@@ -79,6 +81,8 @@ Friend Class FormHarness
                 Dim text As String = formOpen.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(formOpen)
                 Messages.Add(text)
                 formOpen.DialogResult = funcAnswer(text)
+            ElseIf formOpen.Modal AndAlso formOpen.Visible AndAlso OnDialog IsNot Nothing Then
+                OnDialog(formOpen)
             End If
         Next
     End Sub
