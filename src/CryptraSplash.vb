@@ -30,6 +30,7 @@ Public NotInheritable Class CryptraSplash
         ' The loop below blocks the UI thread, so the labels must be painted now or they stay
         ' blank.
         Me.Refresh()
+        Application.DoEvents()    'Under Mono, Refresh leaves the child labels to the message queue.
 
         ' This resets the designer value of 50 so the bar starts empty.
         Me.progressbarSplash.Value = 0
