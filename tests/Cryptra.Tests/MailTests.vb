@@ -44,6 +44,16 @@ Public Class MailTests
             End Sub)
     End Sub
 
+    Private Shared Function IsListening(ByVal port As Integer) As Boolean
+        Try
+            Using client As New TcpClient("127.0.0.1", port)
+                Return True
+            End Using
+        Catch ex As SocketException
+            Return False
+        End Try
+    End Function
+
     <Fact>
     Public Sub SendMailsTheEncryptedFileToTheServer()
         Dim medium As New OtpMedium(10000)
@@ -59,7 +69,7 @@ Public Class MailTests
             Try
                 FormHarness.Run(Function(text) DialogResult.OK,
                     Sub(harness)
-                        harness.WaitFor(Function() Directory.Exists(Path.Combine(mailbox, "new")), 10)
+                        harness.WaitFor(Function() IsListening(port), 10)
                         booleanMailEnabled = True
                         booleanMailSSL = False
                         stringMailSender = "me@example.org"
