@@ -98,9 +98,13 @@ Module ModuleCryptra
         Catch ex2 As System.IO.IOException
             MessageBox.Show("The drive you selected is not ready.  Make sure the drive contains valid media.")
             intMailEnable = 0
+            booleanMailEnabled = False
+            Exit Sub
         Catch ex As Exception
             MessageBox.Show("An unknown error occurred.  " & ex.Message)
             intMailEnable = 0
+            booleanMailEnabled = False
+            Exit Sub
         End Try
 
         If intMailEnable = 0 Then

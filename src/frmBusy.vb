@@ -93,9 +93,13 @@ Public Class frmBusy
 
     ''' <summary>
     ''' Runs on the UI thread after DoWork returns, even when it exits early or throws. This keeps
-    ''' the wait loop from running forever.
+    ''' the wait loop from running forever. A throw is shown, and the form returns Abort to its caller.
     ''' </summary>
     Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("Compression failed.  " & e.Error.Message, "Compression Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.DialogResult = DialogResult.Abort
+        End If
         booleanZipOpFinished = True
     End Sub
 End Class

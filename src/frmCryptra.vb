@@ -264,7 +264,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                 fncGetLastOTPByteUsed = strLastOTPByteUsed2 Xor Int64OTPIdxXorMask
                 Exit Function
             Catch exc As Exception
-                MessageBox.Show("An unknown error occurred.  " & exfilenotfound.Message)
+                MessageBox.Show("An unknown error occurred.  " & exc.Message)
                 fncGetLastOTPByteUsed = -1
                 Exit Function
             End Try
@@ -273,6 +273,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             fncGetLastOTPByteUsed = -1
         Catch exc As Exception
             MessageBox.Show("An unknown error occurred.  " & exc.Message)
+            If sr IsNot Nothing Then sr.Close()
             fncGetLastOTPByteUsed = -1
         End Try
         If fncGetLastOTPByteUsed < 0 Or fncGetLastOTPByteUsed > int64MaxBytesInOTP Then
@@ -349,12 +350,12 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         Else
             textboxInputFilename.Text = stringCurrentWorkFile
         End If
-        stringOutputFileDir = Path.GetDirectoryName(stringCurrentWorkFile)
+        stringOutputFileDir = Path.GetDirectoryName(Path.GetFullPath(stringCurrentWorkFile))
         If Not stringOutputFileDir.Substring(stringOutputFileDir.Length - 1, 1) = "\" Then
             stringOutputFileDir = stringOutputFileDir & "\"
         End If
         textboxOutputFileDir.Text = stringOutputFileDir
-        stringCurrentWorkFileExt = fncGetFileExt(stringCurrentWorkFile)
+        stringCurrentWorkFileExt = fncGetFileExt(Path.GetFileName(stringCurrentWorkFile))
         If stringCurrentWorkFileExt.ToUpper = constEncryptedFNExt.ToUpper Then
             If int64WorkFileSize <= int64EncryptedFileHeaderLen Then
                 MessageBox.Show("File corrupt or invalid.", "File invalid", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -766,8 +767,9 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             stringEncryptedHeader = fncEncryptDecryptString(stringEncryptedHeader)
             If booleanUsingcompression Then
                 stringZipOp = "Compression"
-                frmBusy.ShowDialog()
+                dlgResult = frmBusy.ShowDialog()
                 frmBusy.Dispose()    'Mono raises Shown once a form; the next operation needs a new one.
+                If dlgResult = DialogResult.Abort Then Exit Sub
                 Me.Refresh()
                 If int64TempFullWorkFilenameSize > int64WorkFileSize Then
                     int64_OTPbytesGainLoss = int64TempFullWorkFilenameSize - int64WorkFileSize
@@ -781,6 +783,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                     dlgResult = MessageBox.Show(stringMsg, stringTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     If dlgResult = DialogResult.No Then
                         checkboxUseCompression.Checked = False
+                        IO.File.Delete(stringTempFullWorkFilename)
                         stringEncryptedHeader = fncEncryptDecryptString(stringEncryptedHeader)
                         stringEncryptedHeader = stringEncryptedHeader.Remove(10, 1).Insert(10, "1")
                         stringEncryptedHeader = fncEncryptDecryptString(stringEncryptedHeader)
@@ -820,6 +823,8 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                 fsnew.Close()
             Catch exiioerror As System.IO.IOException
                 MessageBox.Show("File in use.  Try again later or release file.", "Busy", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                fsWork.Close()
+                fsOTP.Close()
                 Exit Sub
             End Try
             Dim fs As FileStream
@@ -932,10 +937,14 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                             sfd.Filter = "All Files (*.*)|*.*"
                             sfd.Title = "Select a new file name or modify existing one"
                             sfd.FileName = stringPlainTextFile
-                            sfd.ShowDialog()
+                            dlgResult = sfd.ShowDialog()
                             stringPlainTextFile = sfd.FileName
                             sfd.Dispose()
                             sfd = Nothing
+                            If dlgResult = DialogResult.Cancel Then
+                                buttonStart.Enabled = True
+                                Exit Sub
+                            End If
                         End If
                     End If
             End Select
@@ -1043,7 +1052,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             End Select
 
             Me.Refresh()
-            If booleanUsingcompression Then IO.File.Delete(stringTempFullWorkFilename)
+            If stringSecurityByte = "2" Then IO.File.Delete(stringTempFullWorkFilename)
             pbrProgress.Value = pbrProgress.Maximum
             lblFileExtension.Enabled = True
             textboxFileExtension.Enabled = True
@@ -1209,6 +1218,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         procDelete.StartInfo.CreateNoWindow = True
         procDelete.Start()
         procDelete.WaitForExit()
+        e.Result = procDelete.ExitCode
         Try
             IO.File.Delete(strTempPath & "sdelete.exe")
         Catch ex As UnauthorizedAccessException
@@ -1218,7 +1228,11 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         End Try
     End Sub
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        MessageBox.Show("File securely erased.", "Secure Erase Completed", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If e.Error Is Nothing AndAlso e.Result = 0 Then
+            MessageBox.Show("File securely erased.", "Secure Erase Completed", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show("File NOT securely erased.", "Secure Erase Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
     Private Sub subCheckForNewVersion(ByRef currentVersion As String, ByRef newVersionDownloadLink As String, ByRef versionInfoLink As String, ByRef versionInfoDownloadDestinationFile As String, ByRef NewVersionDownloadDestination As String)

@@ -41,6 +41,11 @@ Public Class MailTests
                 Assert.Equal("587", setup.textboxMailServerPort.Text)
                 setup.buttonMailCancel.PerformClick()
                 Assert.Empty(harness.Messages)
+                ' A medium that can't be read: the error is told and mail is off.
+                stringOTPMailFileName = Path.Combine(medium.Folder, "gone", "R9012345.MAI")
+                subGetMailSetup()
+                Assert.False(booleanMailEnabled)
+                Assert.Equal({"The drive you selected is not ready.  Make sure the drive contains valid media."}, harness.Messages)
             End Sub)
     End Sub
 
