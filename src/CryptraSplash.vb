@@ -25,7 +25,7 @@ Public NotInheritable Class CryptraSplash
     End Sub
     ' End main form controls.
 
-    Private Sub SiteDLsSplash_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
+    Private Sub CryptraSplash_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
 
         ' The loop below blocks the UI thread, so the labels must be painted now or they stay
         ' blank.

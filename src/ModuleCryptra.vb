@@ -1,5 +1,5 @@
 Module ModuleCryptra
-    Public int32SecondsToDispaySplashScreen As Integer = 3000
+    Public int32MillisecondsToDisplaySplashScreen As Integer = 3000
     Public frmSplash As CryptraSplash
     Public splashTimer As Timer
     Public Class ArgumentType
@@ -212,7 +212,7 @@ Module ModuleCryptra
         Application.DoEvents()
 
         ' Set the interval to 3 seconds.
-        splashTimer.Interval = int32SecondsToDispaySplashScreen
+        splashTimer.Interval = int32MillisecondsToDisplaySplashScreen
 
         ' Start the timer.
         splashTimer.Start()

@@ -56,10 +56,10 @@ Public Class frmBusy
                 'Get the initial file size of the temporary work file after compression.
                 Try
                     'Establish the file information.
-                    Dim intInitialCompressionFileInfo As New IO.FileInfo(stringTempFullWorkFilename)
+                    Dim fiInitialCompressionFile As New IO.FileInfo(stringTempFullWorkFilename)
 
                     'Get the size of the file.
-                    int64TempFullWorkFilenameSize = intInitialCompressionFileInfo.Length
+                    int64TempFullWorkFilenameSize = fiInitialCompressionFile.Length
                 Catch ex As Exception
                     MessageBox.Show("No file selected.", "No File", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Exit Sub
