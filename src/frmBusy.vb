@@ -9,9 +9,9 @@ Public Class frmBusy
         'Find out what the operation is and set the text.
         Select Case stringZipOp
             ' These strings must match the cases in BackgroundWorker2_DoWork.
-            Case "Compression"
+            Case stringCompressionOperation
                 labelBusyOperation.Text = "Compressing..."
-            Case "DeCompression"
+            Case stringDeCompressionOperation
                 labelBusyOperation.Text = "DeCompressing..."
         End Select
     End Sub
@@ -38,7 +38,7 @@ Public Class frmBusy
         'Here is where we set up all of the appropriate background work that needs to be done.
         'Start with the appropriate method.
         Select Case stringZipOp
-            Case "Compression"
+            Case stringCompressionOperation
                 'Deal with the compression issues.
                 'Create an initial temporary work file.
                 stringTempFullWorkFilename = Path.GetTempPath().ToString & stringTempWorkFilename
@@ -64,7 +64,7 @@ Public Class frmBusy
                     MessageBox.Show("No file selected.", "No File", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Exit Sub
                 End Try
-            Case "DeCompression"
+            Case stringDeCompressionOperation
                 'Deal with the decompression issues.
                 'Use only AES encryption on the initial decompression.
                 'AES 256 bit key.

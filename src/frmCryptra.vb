@@ -766,7 +766,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             stringEncryptedHeader = stringEncryptedHeader & int64WorkFileSize.ToString.PadRight(12, " "c)
             stringEncryptedHeader = fncEncryptDecryptString(stringEncryptedHeader)
             If booleanUsingcompression Then
-                stringZipOp = "Compression"
+                stringZipOp = stringCompressionOperation
                 dlgResult = frmBusy.ShowDialog()
                 frmBusy.Dispose()    'Mono raises Shown once a form; the next operation needs a new one.
                 If dlgResult = DialogResult.Abort Then Exit Sub
@@ -920,7 +920,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                 MessageBox.Show("Error updating OTP index file [NSR]", "Update error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Else    'Decrypting
-            stringZipOp = "DeCompression"
+            stringZipOp = stringDeCompressionOperation
             stringPlainTextFile = stringEncryptedFN.Substring(0, stringEncryptedFN.Length - constEncryptedFNExt.Length) & stringExtractedWorkFileExt
             stringPlainTextFile = stringOutputFileDir & IO.Path.GetFileName(stringPlainTextFile)
             Select Case stringSecurityByte
