@@ -41,7 +41,7 @@ Public Class frmBusy
             Case stringCompressionOperation
                 'Deal with the compression issues.
                 'Create an initial temporary work file.
-                stringTempFullWorkFilename = Path.GetTempPath().ToString & stringTempWorkFilename
+                stringTempFullWorkFilename = Path.GetTempPath() & stringTempWorkFilename
                 'Use only AES encryption on the initial compression.
                 'AES 256 bit key.
                 Using zipOp As New ZipFile()

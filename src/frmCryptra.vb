@@ -702,7 +702,6 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         End If
     End Sub
     Private Sub buttonStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonStart.Click
-        Dim booRelaxed As Boolean = True
         Dim dlgResult As DialogResult
         Dim statusblock As Integer = 0
         Dim valIncrement As Integer = 1
@@ -712,14 +711,13 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         btnExit.Focus()
         Dim stringMsg As String
         Dim stringTitle As String
-        Dim lngWorkFileSize As Long = int64WorkFileSize
-        If lngWorkFileSize > 100000000 Then
+        If int64WorkFileSize > 100000000 Then
             valIncrement = 100000
         Else
-            If lngWorkFileSize > 1000000 Then
+            If int64WorkFileSize > 1000000 Then
                 valIncrement = 1000
             Else
-                If lngWorkFileSize > 10000 Then
+                If int64WorkFileSize > 10000 Then
                     valIncrement = 10
                 Else
                     valIncrement = 1
@@ -791,15 +789,13 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                         labelBytesSaved.Text = stringOTPbytesGainLoss
                     Else
                         stringCurrentWorkFile = stringTempFullWorkFilename
-                        Dim tempWFSize As Long
-                        tempWFSize = int64TempFullWorkFilenameSize
-                        If tempWFSize > 100000000 Then
+                        If int64TempFullWorkFilenameSize > 100000000 Then
                             valIncrement = 100000
                         Else
-                            If tempWFSize > 1000000 Then
+                            If int64TempFullWorkFilenameSize > 1000000 Then
                                 valIncrement = 1000
                             Else
-                                If tempWFSize > 10000 Then
+                                If int64TempFullWorkFilenameSize > 10000 Then
                                     valIncrement = 10
                                 Else
                                     valIncrement = 1
@@ -899,7 +895,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
                         textboxBytesSaved.BackColor = Color.Pink
                         textboxBytesSaved.Text = int64_OTPbytesGainLoss.ToString("N0")
                     Else
-                        If booleanOTPbytesSaved = booRelaxed Then
+                        If booleanOTPbytesSaved Then
                             labelBytesSaved.Text = stringOTPbytesSaved
                             textboxBytesSaved.BackColor = Color.LightGreen
                             textboxBytesSaved.Text = int64_OTPbytesGainLoss.ToString("N0")
@@ -960,7 +956,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
             Select Case stringSecurityByte
                 Case "2"
                     Dim strTempPath As String
-                    strTempPath = IO.Path.GetTempPath.ToString
+                    strTempPath = IO.Path.GetTempPath
                     stringTempFullWorkFilename = strTempPath & stringTempWorkFilename
                     stringPlainTextFileC = stringTempFullWorkFilename
                 Case Else
@@ -1208,7 +1204,7 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
         Dim aType As ArgumentType
         aType = CType(e.Argument, ArgumentType)
         Dim strTempPath As String
-        strTempPath = IO.Path.GetTempPath.ToString
+        strTempPath = IO.Path.GetTempPath
         My.Computer.FileSystem.WriteAllBytes(strTempPath & "sdelete.exe", My.Resources.sdelete, False)
         Dim procDelete As New Process()
         procDelete.StartInfo.UseShellExecute = False
@@ -1293,14 +1289,12 @@ Public Sub subGetVolumeLabel(ByVal drvpath As String)
     End Sub
     Private Sub subCheckForUpdates(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdatesMenuItem.Click
         Dim strTempPath As String
-        Dim strTempPath2 As String
-        strTempPath = IO.Path.GetTempPath.ToString
-        strTempPath2 = IO.Path.GetTempPath.ToString
+        strTempPath = IO.Path.GetTempPath
 
         Me.Refresh()
         Me.Cursor = Cursors.AppStarting
         'Call the function to CheckForNewVersion.
-        subCheckForNewVersion(stringCryptraCurrentVersion, stringCryptraSetupURL, stringCryptraVersionInfoURL, strTempPath2 & "CVI.txt", strTempPath)
+        subCheckForNewVersion(stringCryptraCurrentVersion, stringCryptraSetupURL, stringCryptraVersionInfoURL, strTempPath & "CVI.txt", strTempPath)
         Me.Cursor = Cursors.Default
     End Sub
 
